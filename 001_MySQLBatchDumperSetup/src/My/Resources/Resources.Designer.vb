@@ -139,6 +139,36 @@ Namespace My.Resources
         End Property
 
         '''<summary>
+        '''  Looks up a localized resource of type System.Byte[].
+        '''</summary>
+        Friend ReadOnly Property Microsoft_Bcl_AsyncInterfaces() As Byte()
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Microsoft_Bcl_AsyncInterfaces", resourceCulture)
+                Return CType(obj, Byte())
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Byte[].
+        '''</summary>
+        Friend ReadOnly Property Microsoft_Extensions_DependencyInjection_Abstractions() As Byte()
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Microsoft_Extensions_DependencyInjection_Abstractions", resourceCulture)
+                Return CType(obj, Byte())
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Byte[].
+        '''</summary>
+        Friend ReadOnly Property Microsoft_Extensions_Logging_Abstractions() As Byte()
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Microsoft_Extensions_Logging_Abstractions", resourceCulture)
+                Return CType(obj, Byte())
+            End Get
+        End Property
+
+        '''<summary>
         '''  Looks up a localized string similar to 19EA0AA4BE06BF209EC71199008451FF *Microsoft.Threading.Tasks.dll
         '''.
         '''</summary>
@@ -196,6 +226,16 @@ Namespace My.Resources
         Friend ReadOnly Property Microsoft_Threading_Tasks1() As Byte()
             Get
                 Dim obj As Object = ResourceManager.GetObject("Microsoft_Threading_Tasks1", resourceCulture)
+                Return CType(obj, Byte())
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Byte[].
+        '''</summary>
+        Friend ReadOnly Property MySQL_BatchDumper() As Byte()
+            Get
+                Dim obj As Object = ResourceManager.GetObject("MySQL_BatchDumper", resourceCulture)
                 Return CType(obj, Byte())
             End Get
         End Property
@@ -286,6 +326,16 @@ Namespace My.Resources
         Friend ReadOnly Property MySqlBackup() As Byte()
             Get
                 Dim obj As Object = ResourceManager.GetObject("MySqlBackup", resourceCulture)
+                Return CType(obj, Byte())
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Byte[].
+        '''</summary>
+        Friend ReadOnly Property MySqlConnector() As Byte()
+            Get
+                Dim obj As Object = ResourceManager.GetObject("MySqlConnector", resourceCulture)
                 Return CType(obj, Byte())
             End Get
         End Property
@@ -487,6 +537,16 @@ Namespace My.Resources
         End Property
 
         '''<summary>
+        '''  Looks up a localized resource of type System.Byte[].
+        '''</summary>
+        Friend ReadOnly Property ServiceController() As Byte()
+            Get
+                Dim obj As Object = ResourceManager.GetObject("ServiceController", resourceCulture)
+                Return CType(obj, Byte())
+            End Get
+        End Property
+
+        '''<summary>
         '''  Looks up a localized string similar to {0}\InstallUtil.exe {0}\{1}.exe.
         '''</summary>
         Friend ReadOnly Property ServiceInstall() As String
@@ -501,6 +561,76 @@ Namespace My.Resources
         Friend ReadOnly Property ServiceUnInstall() As String
             Get
                 Return ResourceManager.GetString("ServiceUnInstall", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Byte[].
+        '''</summary>
+        Friend ReadOnly Property System_Buffers() As Byte()
+            Get
+                Dim obj As Object = ResourceManager.GetObject("System_Buffers", resourceCulture)
+                Return CType(obj, Byte())
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Byte[].
+        '''</summary>
+        Friend ReadOnly Property System_Diagnostics_DiagnosticSource() As Byte()
+            Get
+                Dim obj As Object = ResourceManager.GetObject("System_Diagnostics_DiagnosticSource", resourceCulture)
+                Return CType(obj, Byte())
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Byte[].
+        '''</summary>
+        Friend ReadOnly Property System_Memory() As Byte()
+            Get
+                Dim obj As Object = ResourceManager.GetObject("System_Memory", resourceCulture)
+                Return CType(obj, Byte())
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Byte[].
+        '''</summary>
+        Friend ReadOnly Property System_Numerics_Vectors() As Byte()
+            Get
+                Dim obj As Object = ResourceManager.GetObject("System_Numerics_Vectors", resourceCulture)
+                Return CType(obj, Byte())
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Byte[].
+        '''</summary>
+        Friend ReadOnly Property System_Resources_Extensions() As Byte()
+            Get
+                Dim obj As Object = ResourceManager.GetObject("System_Resources_Extensions", resourceCulture)
+                Return CType(obj, Byte())
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Byte[].
+        '''</summary>
+        Friend ReadOnly Property System_Runtime_CompilerServices_Unsafe() As Byte()
+            Get
+                Dim obj As Object = ResourceManager.GetObject("System_Runtime_CompilerServices_Unsafe", resourceCulture)
+                Return CType(obj, Byte())
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Byte[].
+        '''</summary>
+        Friend ReadOnly Property System_Threading_Tasks_Extensions() As Byte()
+            Get
+                Dim obj As Object = ResourceManager.GetObject("System_Threading_Tasks_Extensions", resourceCulture)
+                Return CType(obj, Byte())
             End Get
         End Property
 
