@@ -1,10 +1,10 @@
 ' Stand-in for System.ServiceProcess.ServiceController, the client of the Windows Service Control
 ' Manager, which Mono leaves unimplemented on Linux. It finds a service that the InstallUtil
-' stand-in registered in Mono's registry (HKLM\SYSTEM\CurrentControlSet\Services) by its
-' ServiceName or DisplayName, starts it with mono-service and a lock file, reports Running while
-' the process named in that lock file lives and Stopped otherwise, and stops it with SIGTERM.
+' stand-in registered (a file named after the ServiceName in the folder ServiceControlManager of
+' the common application data, holding its DisplayName and its exe) by its ServiceName or
+' DisplayName, starts it with mono-service and a lock file, reports Running while the process
+' named in that lock file lives and Stopped otherwise, and stops it with SIGTERM.
 Imports System.IO
-Imports Microsoft.Win32
 
 Namespace System.ServiceProcess
 
@@ -24,12 +24,12 @@ Namespace System.ServiceProcess
         Private ReadOnly lockFile As String
 
         Public Sub New(name As String)
-            Dim services As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services")
-            For Each serviceName As String In If(services?.GetSubKeyNames(), {})
-                Dim service As RegistryKey = services.OpenSubKey(serviceName)
-                If String.Compare(serviceName, name, True) = 0 OrElse service.GetValue("DisplayName") = name Then
-                    imagePath = service.GetValue("ImagePath")
-                    lockFile = Path.Combine(Path.GetTempPath(), serviceName & ".lock")
+            Dim services As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ServiceControlManager")
+            For Each service As String In If(Directory.Exists(services), Directory.GetFiles(services), {})
+                Dim displayNameAndExe As String() = File.ReadAllLines(service)
+                If String.Compare(Path.GetFileName(service), name, True) = 0 OrElse displayNameAndExe(0) = name Then
+                    imagePath = displayNameAndExe(1)
+                    lockFile = Path.Combine(Path.GetTempPath(), Path.GetFileName(service) & ".lock")
                 End If
             Next
             If imagePath Is Nothing Then Throw New InvalidOperationException("Service " & name & " was not found on computer '.'.")
