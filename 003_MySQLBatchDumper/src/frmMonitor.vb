@@ -89,8 +89,9 @@ Public Class frmMonitor
 
     Private Sub BeendenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BeendenToolStripMenuItem.Click
         Try
-            ' Closing this form ends the tray application and disposes the icon with the component
-            ' container.
+            ' Closing this form ends the tray application. The icon is disposed first: Mono's
+            ' NotifyIcon does not join the component container, and its finalizer would block the exit.
+            NotifyIcon1.Dispose()
             Me.Close()
         Catch ex As Exception
             MsgBox("Beenden fehlgeschlagen", MsgBoxStyle.Exclamation)
