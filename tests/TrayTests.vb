@@ -132,4 +132,19 @@ Public Class TrayTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub FormsLogErrorsBesideTheProgramAndRotatePastTwoMebibytes()
+        Dim errorLog As String = Path.Combine(Folder, "Error.txt")
+        Dim rotated As String = errorLog & "_" & Now.ToShortDateString
+        Using monitor As New frmMonitor, settings As New Main, schedule As New frmScheduler
+            For Each log As Action(Of String) In New Action(Of String)() {AddressOf monitor.WriteErrorLog, AddressOf settings.WriteErrorLog, AddressOf schedule.WriteErrorLog}
+                File.Delete(rotated)
+                File.WriteAllText(errorLog, New String("x"c, 2097153))
+                log("Fehler im Formular")
+                Assert.Equal(2097153, New FileInfo(rotated).Length)
+                Assert.Contains("Fehler im Formular", File.ReadAllText(errorLog))
+            Next
+        End Using
+    End Sub
+
 End Class
