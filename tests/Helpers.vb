@@ -70,4 +70,18 @@ Module Helpers
         Assert.True(condition())
     End Sub
 
+    ''' <summary>A log past 2 MiB is renamed with the short date appended, and the entry starts a new Error.txt beside the program.</summary>
+    Sub AssertErrorLogRotates(writeErrorLog As Action(Of String))
+        Dim errorLog As String = Path.Combine(Folder, "Error.txt")
+        Dim rotated As String = errorLog & "_" & Now.ToShortDateString
+        File.Delete(rotated)
+        File.WriteAllText(errorLog, New String("x"c, 2097153))
+
+        writeErrorLog("Fehler nach dem Wechsel")
+
+        Assert.Equal(2097153, New FileInfo(rotated).Length)
+        Assert.Contains("Fehler nach dem Wechsel", File.ReadAllText(errorLog))
+        Assert.True(New FileInfo(errorLog).Length < 1000)
+    End Sub
+
 End Module

@@ -109,16 +109,7 @@ Public Class ServiceTests
 
     <Fact>
     Public Sub ErrorLogIsRotatedPastTwoMebibytes()
-        Dim errorLog As String = Path.Combine(Folder, "Error.txt")
-        Dim rotated As String = errorLog & "_" & Now.ToShortDateString
-        File.Delete(rotated)
-        File.WriteAllText(errorLog, New String("x"c, 2097153))
-
-        Call New PN_MySQL_Backup().WriteErrorLog("Fehler nach dem Wechsel")
-
-        Assert.Equal(2097153, New FileInfo(rotated).Length)
-        Assert.Contains("Fehler nach dem Wechsel", File.ReadAllText(errorLog))
-        Assert.True(New FileInfo(errorLog).Length < 1000)
+        AssertErrorLogRotates(AddressOf New PN_MySQL_Backup().WriteErrorLog)
     End Sub
 
 End Class

@@ -134,16 +134,10 @@ Public Class TrayTests
 
     <Fact>
     Public Sub FormsLogErrorsBesideTheProgramAndRotatePastTwoMebibytes()
-        Dim errorLog As String = Path.Combine(Folder, "Error.txt")
-        Dim rotated As String = errorLog & "_" & Now.ToShortDateString
         Using monitor As New frmMonitor, settings As New Main, schedule As New frmScheduler
-            For Each log As Action(Of String) In New Action(Of String)() {AddressOf monitor.WriteErrorLog, AddressOf settings.WriteErrorLog, AddressOf schedule.WriteErrorLog}
-                File.Delete(rotated)
-                File.WriteAllText(errorLog, New String("x"c, 2097153))
-                log("Fehler im Formular")
-                Assert.Equal(2097153, New FileInfo(rotated).Length)
-                Assert.Contains("Fehler im Formular", File.ReadAllText(errorLog))
-            Next
+            AssertErrorLogRotates(AddressOf monitor.WriteErrorLog)
+            AssertErrorLogRotates(AddressOf settings.WriteErrorLog)
+            AssertErrorLogRotates(AddressOf schedule.WriteErrorLog)
         End Using
     End Sub
 

@@ -22,7 +22,6 @@ Namespace System.ServiceProcess
 
         Private ReadOnly imagePath As String
         Private ReadOnly lockFile As String
-
         Public Sub New(name As String)
             Dim services As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ServiceControlManager")
             For Each service As String In If(Directory.Exists(services), Directory.GetFiles(services), {})
