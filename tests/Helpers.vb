@@ -70,16 +70,23 @@ Module Helpers
         Assert.True(condition())
     End Sub
 
-    ''' <summary>A log past 2 MiB is renamed with the short date appended, and the entry starts a new Error.txt beside the program.</summary>
+    ''' <summary>A log past 2 MiB is renamed with the date and time appended, also where the short date has slashes, and the entry starts a new Error.txt beside the program.</summary>
     Sub AssertErrorLogRotates(writeErrorLog As Action(Of String))
         Dim errorLog As String = Path.Combine(Folder, "Error.txt")
-        Dim rotated As String = errorLog & "_" & Now.ToShortDateString
-        File.Delete(rotated)
+        For Each rotated As String In Directory.GetFiles(Folder, "Error.txt_*")
+            File.Delete(rotated)
+        Next
         File.WriteAllText(errorLog, New String("x"c, 2097153))
 
-        writeErrorLog("Fehler nach dem Wechsel")
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            writeErrorLog("Fehler nach dem Wechsel")
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
 
-        Assert.Equal(2097153, New FileInfo(rotated).Length)
+        Assert.Equal(2097153, New FileInfo(Directory.GetFiles(Folder, "Error.txt_*").Single()).Length)
         Assert.Contains("Fehler nach dem Wechsel", File.ReadAllText(errorLog))
         Assert.True(New FileInfo(errorLog).Length < 1000)
     End Sub

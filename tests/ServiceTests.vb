@@ -7,11 +7,11 @@ Public Class ServiceTests
 
     Private ReadOnly BackupFolder As String = Path.Combine(Path.GetTempPath(), "backup_tests_" & Guid.NewGuid().ToString("N"))
 
-    ''' <summary>Three older dumps whose names sort the other way round from their age, and a file of another database.</summary>
+    ''' <summary>Three older dumps whose names sort the other way round from their age, and the oldest dumps of two other databases, one whose name begins with this one's.</summary>
     Private Sub CreateOlderDumps()
         Directory.CreateDirectory(BackupFolder)
         Dim age As Integer = 1
-        For Each name As String In {"backup_test_a.sql", "backup_test_b.sql", "backup_test_c.sql", "other.sql"}
+        For Each name As String In {"backup_test_2019_01_01_00_00_00.sql", "backup_test_2019_01_02_00_00_00.sql", "backup_test_2019_01_03_00_00_00.sql", "other.sql", "backup_test_alt_2019_01_01_00_00_00.sql"}
             File.WriteAllText(Path.Combine(BackupFolder, name), "old")
             File.SetLastWriteTime(Path.Combine(BackupFolder, name), New DateTime(2020, 1, 1).AddDays(-age))
             age += 1
@@ -27,10 +27,11 @@ Public Class ServiceTests
         Call New MyJob().Execute(Nothing)
 
         Dim dumps As String() = Directory.GetFiles(BackupFolder, "backup_test*.sql").Select(AddressOf Path.GetFileName).OrderBy(Function(f) f).ToArray()
-        Assert.Equal(2, dumps.Length)
-        Assert.Matches("^backup_test_" & Format(Now, "yyyy_MM_dd") & "_\d\d_\d\d_\d\d\.sql$", dumps(0))
-        Assert.Equal("backup_test_a.sql", dumps(1))
-        Assert.Contains("(3,'Clara')", File.ReadAllText(Path.Combine(BackupFolder, dumps(0))))
+        Assert.Equal(3, dumps.Length)
+        Assert.Equal("backup_test_2019_01_01_00_00_00.sql", dumps(0))
+        Assert.Matches("^backup_test_" & Format(Now, "yyyy_MM_dd") & "_\d\d_\d\d_\d\d\.sql$", dumps(1))
+        Assert.Equal("backup_test_alt_2019_01_01_00_00_00.sql", dumps(2))
+        Assert.Contains("(3,'Clara')", File.ReadAllText(Path.Combine(BackupFolder, dumps(1))))
         Assert.True(File.Exists(Path.Combine(BackupFolder, "other.sql")))
 
         Assert.Equal(1, Query("SELECT * FROM Stdrdwerte WHERE feld = 'LastMySQLBackup'").Rows.Count)
@@ -50,8 +51,18 @@ Public Class ServiceTests
         Call New MyJob().Execute(Nothing)
 
         Assert.Contains("Access denied", File.ReadAllText(Path.Combine(Folder, "Error.txt")))
-        Assert.Equal({"backup_test_a.sql", "backup_test_b.sql"}, Directory.GetFiles(BackupFolder, "backup_test*.sql").Select(AddressOf Path.GetFileName).OrderBy(Function(f) f))
+        Assert.Equal({"backup_test_2019_01_01_00_00_00.sql", "backup_test_2019_01_02_00_00_00.sql", "backup_test_alt_2019_01_01_00_00_00.sql"}, Directory.GetFiles(BackupFolder, "backup_test*.sql").Select(AddressOf Path.GetFileName).OrderBy(Function(f) f))
         Assert.Equal(0, Query("SELECT * FROM Stdrdwerte").Rows.Count)
+
+        ' A share that can't be logged on to: no dump, and no success recorded.
+        WriteConfig("BackupPath", BackupFolder, "UNC_Using", "true", "UNC_Path", Path.Combine(BackupFolder, "keine_freigabe"), "ProtokollActive", "true")
+
+        Call New MyJob().Execute(Nothing)
+
+        Assert.Contains("UNC-Anmeldung ist fehlgeschlagen", File.ReadAllText(Path.Combine(Folder, "Error.txt")))
+        Assert.Equal(3, Directory.GetFiles(BackupFolder, "backup_test*.sql").Length)
+        Assert.Equal(0, Query("SELECT * FROM Stdrdwerte").Rows.Count)
+        Assert.Equal(0, Query("SELECT * FROM log").Rows.Count)
     End Sub
 
     Private Function ScheduledTrigger(ParamArray config As String()) As ITrigger
@@ -105,6 +116,17 @@ Public Class ServiceTests
         CallPrivate(service, "OnStart", New Object() {New String() {}})
         Threading.Thread.Sleep(1000)
         Assert.Null(GetPrivate(service, "scheduler"))
+    End Sub
+
+    <Fact>
+    Public Sub FileEventsAreFoundAndRemovedByTheirFile()
+        Dim events As New FileSystemEventsContainer
+        Dim file As New FileInfo(Path.Combine(BackupFolder, "backup_test.sql"))
+        events.Add(file)
+        Assert.True(events.ContainsKey(New FileInfo(file.FullName)))
+        events.Remove(file)
+        Assert.False(events.ContainsKey(file))
+        Assert.Equal(0, events.Count)
     End Sub
 
     <Fact>

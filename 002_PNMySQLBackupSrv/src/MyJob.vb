@@ -244,6 +244,7 @@ Public Class MyJob : Implements IJob
                                         mb.ExportToFile(backupfile)
                                     Else
                                         srv.WriteErrorLog("Backup konnte nicht gestartet werden. UNC-Anmeldung ist fehlgeschlagen")
+                                        Exit Try
                                     End If
                                 End Using
                             Else
@@ -251,8 +252,8 @@ Public Class MyJob : Implements IJob
                                 mb.ExportToFile(backupfile)
                             End If
                             mc.Close()
-                            ' Reached only when nothing above threw. It controls whether the run
-                            ' is recorded as a success.
+                            ' Reached only when nothing above threw and the UNC log-on, if used,
+                            ' succeeded. It controls whether the run is recorded as a success.
                             Success = True
                         End Using
                     End Using
@@ -276,9 +277,9 @@ Public Class MyJob : Implements IJob
                     ' every backup.
                     If NonDeletedObjects >= 1 Then
                         Dim di As IO.DirectoryInfo = New IO.DirectoryInfo(BackupPath)
-                        ' Matches any .sql file whose name begins with Database, not only the
-                        ' files this job wrote.
-                        Dim aryFi As IO.FileInfo() = di.GetFiles(Database & "*.sql")
+                        ' Matches the names this job writes, Database_yyyy_MM_dd_HH_mm_ss.sql, so
+                        ' dumps of a database whose name begins with Database are not counted.
+                        Dim aryFi As IO.FileInfo() = di.GetFiles(Database & "_????_??_??_??_??_??.sql")
                         Array.Sort(aryFi, New clsCompareFileInfo)
                         Dim fi As IO.FileInfo
                         Dim FileCount As Integer = 0

@@ -167,7 +167,7 @@ Class FileSystemEventsContainer
 
             fse = New FileSystemEventState(key)
 
-            MyBase.Add(fse.Guid.ToString("D"), fse)
+            MyBase.Add(key.FullName, fse)
         End SyncLock
     End Sub
 
@@ -179,7 +179,7 @@ Class FileSystemEventsContainer
                           FileSystemEventState)
 
             If fse IsNot Nothing Then
-                MyBase.Remove(fse.Guid.ToString("D"))
+                MyBase.Remove(file.FullName)
             End If
         End SyncLock
     End Sub
@@ -324,7 +324,7 @@ Public Class PN_MySQL_Backup : Inherits ServiceBase
 
     ''' <summary>
     ''' Appends to Error.txt beside the entry assembly. Above 2097152 bytes (2 × 1024 × 1024) the
-    ''' file is renamed with the short date appended, and a new one is started. Every exception is
+    ''' file is renamed with the date and time appended, and a new one is started. Every exception is
     ''' swallowed, so logging never throws into callers.
     ''' </summary>
     Public Sub WriteErrorLog(ByVal ErrorMessage As String)
@@ -334,18 +334,18 @@ Public Class PN_MySQL_Backup : Inherits ServiceBase
                 Dim f As New FileInfo(lFile)
                 If f.Exists Then
                     'Archivos no mayores de 2Mb
-                    If f.Length > 2097152 Then f.MoveTo(lFile & "_" & Now.ToShortDateString)
+                    If f.Length > 2097152 Then f.MoveTo(lFile & "_" & Format(Now, "yyyy_MM_dd_HH_mm_ss"))
                 End If
-                Dim s As New FileStream(lFile, FileMode.OpenOrCreate, FileAccess.Write)
-                Dim w As New StreamWriter(s)
-                ' OpenOrCreate positions at byte 0, so the stream seeks to the end to append
-                ' instead of overwriting.
-                w.BaseStream.Seek(0, SeekOrigin.End)
-                w.WriteLine()
-                w.Write(Now)
-                w.Write(" " + ErrorMessage + vbCrLf + "---------------------------------------------------------------------------------------------------------------------------------")
-                w.Close()
-                s.Close()
+                Using s As New FileStream(lFile, FileMode.OpenOrCreate, FileAccess.Write), w As New StreamWriter(s)
+                    ' OpenOrCreate positions at byte 0, so the stream seeks to the end to append
+                    ' instead of overwriting.
+                    w.BaseStream.Seek(0, SeekOrigin.End)
+                    w.WriteLine()
+                    w.Write(Now)
+                    w.Write(" " + ErrorMessage + vbCrLf + "---------------------------------------------------------------------------------------------------------------------------------")
+                    w.Close()
+                    s.Close()
+                End Using
             End If
         Catch
             'No log Error

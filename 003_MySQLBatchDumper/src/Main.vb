@@ -364,6 +364,7 @@ Public Class Main
             End If
             While sc.Status <> ServiceProcess.ServiceControllerStatus.Stopped
                 Threading.Thread.Sleep(1000)
+                sc.Refresh()
             End While
             If sc.Status = ServiceProcess.ServiceControllerStatus.Stopped Then
                 sc.Start()
@@ -407,9 +408,9 @@ Public Class Main
 
                 If FI.Exists Then
                     ' 2097152 bytes = 2 * 1024 * 1024, i.e. 2 MiB. Above that, the file is renamed
-                    ' with the current culture's short date appended, and a new file is started.
+                    ' with the date and time appended, and a new file is started.
                     If FI.Length > 2097152 Then
-                        newfilename = path & "_" & (Now).ToShortDateString
+                        newfilename = path & "_" & Format(Now, "yyyy_MM_dd_HH_mm_ss")
                         FI.MoveTo(newfilename)
                     End If
                 End If
@@ -426,6 +427,7 @@ Public Class Main
                 FS.Close()
             End If
         Catch ex As Exception
+            If FS IsNot Nothing Then FS.Close()
         End Try
 
     End Sub

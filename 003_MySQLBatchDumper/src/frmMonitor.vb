@@ -6,17 +6,17 @@ Public Class frmMonitor
         Dim ServiceName As String = "ZENDAVIO MySQL Backup"
 
         Try
-            Dim ps As ServiceController = New ServiceController(ServiceName)
-
-            ' The seven checks cover every ServiceControllerStatus value; an empty string comes
-            ' back only when the query throws, such as when no service of this name is installed.
-            If ps.Status = ServiceControllerStatus.Stopped Then Return "Der Dienst wird nicht ausgeführt"
-            If ps.Status = ServiceControllerStatus.Running Then Return "Der Dienst wird ausgeführt"
-            If ps.Status = ServiceControllerStatus.Paused Then Return "Der Dienst wurde angehalten"
-            If ps.Status = ServiceControllerStatus.StopPending Then Return "Der Dienst wird beendet"
-            If ps.Status = ServiceControllerStatus.StartPending Then Return "Der Dienst wird gestartet"
-            If ps.Status = ServiceControllerStatus.PausePending Then Return "Das Anhalten des Dienstes steht aus"
-            If ps.Status = ServiceControllerStatus.ContinuePending Then Return "Die Fortsetzung des Dienstes steht aus"
+            Using ps As ServiceController = New ServiceController(ServiceName)
+                ' The seven checks cover every ServiceControllerStatus value; an empty string comes
+                ' back only when the query throws, such as when no service of this name is installed.
+                If ps.Status = ServiceControllerStatus.Stopped Then Return "Der Dienst wird nicht ausgeführt"
+                If ps.Status = ServiceControllerStatus.Running Then Return "Der Dienst wird ausgeführt"
+                If ps.Status = ServiceControllerStatus.Paused Then Return "Der Dienst wurde angehalten"
+                If ps.Status = ServiceControllerStatus.StopPending Then Return "Der Dienst wird beendet"
+                If ps.Status = ServiceControllerStatus.StartPending Then Return "Der Dienst wird gestartet"
+                If ps.Status = ServiceControllerStatus.PausePending Then Return "Das Anhalten des Dienstes steht aus"
+                If ps.Status = ServiceControllerStatus.ContinuePending Then Return "Die Fortsetzung des Dienstes steht aus"
+            End Using
 
         Catch ex As Exception
             WriteErrorLog(ex.Message & "_" & ex.StackTrace)
@@ -53,6 +53,7 @@ Public Class frmMonitor
             ' nothing gets registered.
             Reg = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run\", False)
             strValue = Reg.GetValue("PN_MySQL_Backup", String.Empty)
+            Reg.Close()
             Path = strValue
 
             ' Writes the Run entry only when none exists or it is empty, so an existing entry is
@@ -61,6 +62,7 @@ Public Class frmMonitor
                 Dim regKey As Microsoft.Win32.RegistryKey
                 regKey = My.Computer.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
                 regKey.SetValue("PN_MySQL_Backup", """" & System.Reflection.Assembly.GetEntryAssembly().Location & """")
+                regKey.Close()
             End If
         Catch ex As Exception
             WriteErrorLog(ex.Message & "_" & ex.StackTrace)
@@ -158,22 +160,22 @@ Public Class frmMonitor
                 Dim fiError As New System.IO.FileInfo(strError)
                 If fiError.Exists = True Then
                     ' Rotate once the log grows past 2 MiB (2 × 1024 × 1024 = 2097152 bytes); the
-                    ' old content keeps a name with the short date appended.
+                    ' old content keeps a name with the date and time appended.
                     If fiError.Length > 2097152 Then
-                        Dim strDatum As String = strError & "_" & Now.ToShortDateString
+                        Dim strDatum As String = strError & "_" & Format(Now, "yyyy_MM_dd_HH_mm_ss")
                         fiError.MoveTo(strDatum)
                     End If
                 End If
-                Dim fsError As New System.IO.FileStream(strError, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
-                Dim sw As New System.IO.StreamWriter(fsError)
-                ' OpenOrCreate starts at offset 0, so seeking to the end makes each entry append
-                ' instead of overwriting earlier text.
-                sw.BaseStream.Seek(0, IO.SeekOrigin.End)
-                sw.WriteLine()
-                sw.Write(Now)
-                sw.Write(" " & ErrorMessage & vbNewLine & "---------------------------------------------------------------------------------------------------------------------------------")
-                sw.Close()
-                fsError.Close()
+                Using fsError As New System.IO.FileStream(strError, IO.FileMode.OpenOrCreate, IO.FileAccess.Write), sw As New System.IO.StreamWriter(fsError)
+                    ' OpenOrCreate starts at offset 0, so seeking to the end makes each entry append
+                    ' instead of overwriting earlier text.
+                    sw.BaseStream.Seek(0, IO.SeekOrigin.End)
+                    sw.WriteLine()
+                    sw.Write(Now)
+                    sw.Write(" " & ErrorMessage & vbNewLine & "---------------------------------------------------------------------------------------------------------------------------------")
+                    sw.Close()
+                    fsError.Close()
+                End Using
             End If
         Catch ex As Exception
         End Try

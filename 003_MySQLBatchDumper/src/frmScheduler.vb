@@ -402,6 +402,7 @@ Public Class frmScheduler
       End If
       While Not myService.Status = ServiceProcess.ServiceControllerStatus.Stopped
         Thread.Sleep(1000)
+        myService.Refresh()
       End While
       If myService.Status = ServiceProcess.ServiceControllerStatus.Stopped Then
         myService.Start()
@@ -439,25 +440,25 @@ Public Class frmScheduler
         Dim objFile As FileInfo = New FileInfo(strLogFile)
 
         If objFile.Exists Then
-          ' Above 2 * 1024 * 1024 = 2,097,152 bytes the log is renamed with the date appended, and
-          ' a new file is started.
+          ' Above 2 * 1024 * 1024 = 2,097,152 bytes the log is renamed with the date and time
+          ' appended, and a new file is started.
           If objFile.Length > (2 * 1024 * 1024) Then
-            Dim strNewFileName As String = strLogFile & "_" & Now.ToShortDateString
+            Dim strNewFileName As String = strLogFile & "_" & Format(Now, "yyyy_MM_dd_HH_mm_ss")
             objFile.MoveTo(strNewFileName)
           End If
         End If
 
-        Dim objStream As FileStream = New FileStream(strLogFile, FileMode.OpenOrCreate, FileAccess.Write)
-        Dim objStreamWriter As StreamWriter = New StreamWriter(objStream)
+        Using objStream As FileStream = New FileStream(strLogFile, FileMode.OpenOrCreate, FileAccess.Write), objStreamWriter As StreamWriter = New StreamWriter(objStream)
 
-        ' OpenOrCreate starts at offset 0, so seeking to the end is what makes this append rather
-        ' than overwrite.
-        objStreamWriter.BaseStream.Seek(0, SeekOrigin.[End])
-        objStreamWriter.WriteLine()
-        objStreamWriter.Write(Now)
-        objStreamWriter.Write(" " & ErrorMessage & ControlChars.CrLf & "---------------------------------------------------------------------------------------------------------------------------------")
-        objStreamWriter.Close()
-        objStream.Close()
+          ' OpenOrCreate starts at offset 0, so seeking to the end is what makes this append rather
+          ' than overwrite.
+          objStreamWriter.BaseStream.Seek(0, SeekOrigin.[End])
+          objStreamWriter.WriteLine()
+          objStreamWriter.Write(Now)
+          objStreamWriter.Write(" " & ErrorMessage & ControlChars.CrLf & "---------------------------------------------------------------------------------------------------------------------------------")
+          objStreamWriter.Close()
+          objStream.Close()
+        End Using
       End If
     Catch ex As Exception
 

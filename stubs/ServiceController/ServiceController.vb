@@ -3,7 +3,8 @@
 ' stand-in registered (a file named after the ServiceName in the folder ServiceControlManager of
 ' the common application data, holding its DisplayName and its exe) by its ServiceName or
 ' DisplayName, starts it with mono-service and a lock file, reports Running while the process
-' named in that lock file lives and Stopped otherwise, and stops it with SIGTERM.
+' named in that lock file lives and Stopped otherwise, and stops it with SIGTERM. Status is read
+' afresh at every call, so Refresh has nothing to do; Dispose comes from Component, as in the original.
 Imports System.IO
 
 Namespace System.ServiceProcess
@@ -19,6 +20,7 @@ Namespace System.ServiceProcess
     End Enum
 
     Public Class ServiceController
+        Inherits ComponentModel.Component
 
         Private ReadOnly imagePath As String
         Private ReadOnly lockFile As String
@@ -42,6 +44,9 @@ Namespace System.ServiceProcess
                 Return ServiceControllerStatus.Stopped
             End Get
         End Property
+
+        Public Sub Refresh()
+        End Sub
 
         Public Sub Start()
             Run("mono-service", String.Format("-l:""{0}"" -d:""{1}"" ""{2}""", lockFile, Path.GetDirectoryName(imagePath), imagePath))
