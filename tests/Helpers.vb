@@ -57,7 +57,7 @@ Module Helpers
     ''' <summary>A fresh database with three customers and the schema that part 002 ships.</summary>
     Sub ResetDatabase()
         Query("DROP DATABASE IF EXISTS " & Database & "; CREATE DATABASE " & Database, "mysql")
-        Query(File.ReadAllText(Path.Combine(Folder, "../../002_PNMySQLBackupSrv/src/Schema.sql")) &
+        Query(File.ReadAllText(Path.Combine(Folder, "../../PNMySQLBackupSrv/src/Schema.sql")) &
               "CREATE TABLE kunden (id INT PRIMARY KEY, name VARCHAR(50));" &
               "INSERT INTO kunden VALUES (1, 'Anna'), (2, 'Bernd'), (3, 'Clara');")
     End Sub
