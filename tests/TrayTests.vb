@@ -33,11 +33,11 @@ Public Class TrayTests
         RegisterService()
         WriteConfig()
         Using monitor As New frmMonitor
-            monitor.StartePNGoogleSyncToolStripMenuItem.PerformClick()
+            monitor.StartePNMySQLBackupToolStripMenuItem.PerformClick()
             WaitFor(Function() CStr(CallPrivate(monitor, "GetServiceStatus")) = "Der Dienst wird ausgeführt")
             ' Give the service's worker thread time to start the scheduler, as a user would.
             Threading.Thread.Sleep(3000)
-            monitor.BeendePNGoogleSyncToolStripMenuItem.PerformClick()
+            monitor.BeendePNMySQLBackupToolStripMenuItem.PerformClick()
             WaitFor(Function() CStr(CallPrivate(monitor, "GetServiceStatus")) = "Der Dienst wird nicht ausgeführt")
         End Using
     End Sub

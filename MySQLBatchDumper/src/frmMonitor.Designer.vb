@@ -28,8 +28,8 @@ Partial Class frmMonitor
         Me.ServerEinstellungenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ZeitplanToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
-        Me.StartePNGoogleSyncToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.BeendePNGoogleSyncToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StartePNMySQLBackupToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BeendePNMySQLBackupToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
         Me.BeendenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.NotifyIcon1 = New System.Windows.Forms.NotifyIcon(Me.components)
@@ -38,7 +38,7 @@ Partial Class frmMonitor
         '
         'ContextMenuStrip1
         '
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ServerEinstellungenToolStripMenuItem, Me.ZeitplanToolStripMenuItem, Me.ToolStripSeparator2, Me.StartePNGoogleSyncToolStripMenuItem, Me.BeendePNGoogleSyncToolStripMenuItem, Me.ToolStripSeparator1, Me.BeendenToolStripMenuItem})
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ServerEinstellungenToolStripMenuItem, Me.ZeitplanToolStripMenuItem, Me.ToolStripSeparator2, Me.StartePNMySQLBackupToolStripMenuItem, Me.BeendePNMySQLBackupToolStripMenuItem, Me.ToolStripSeparator1, Me.BeendenToolStripMenuItem})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
         Me.ContextMenuStrip1.Size = New System.Drawing.Size(225, 126)
         Me.ContextMenuStrip1.Text = "ZENDAVIO MySQL-Backup"
@@ -60,17 +60,17 @@ Partial Class frmMonitor
         Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
         Me.ToolStripSeparator2.Size = New System.Drawing.Size(221, 6)
         '
-        'StartePNGoogleSyncToolStripMenuItem
+        'StartePNMySQLBackupToolStripMenuItem
         '
-        Me.StartePNGoogleSyncToolStripMenuItem.Name = "StartePNGoogleSyncToolStripMenuItem"
-        Me.StartePNGoogleSyncToolStripMenuItem.Size = New System.Drawing.Size(224, 22)
-        Me.StartePNGoogleSyncToolStripMenuItem.Text = "ZENDAVIO-MySQL Backup starten"
+        Me.StartePNMySQLBackupToolStripMenuItem.Name = "StartePNMySQLBackupToolStripMenuItem"
+        Me.StartePNMySQLBackupToolStripMenuItem.Size = New System.Drawing.Size(224, 22)
+        Me.StartePNMySQLBackupToolStripMenuItem.Text = "ZENDAVIO-MySQL Backup starten"
         '
-        'BeendePNGoogleSyncToolStripMenuItem
+        'BeendePNMySQLBackupToolStripMenuItem
         '
-        Me.BeendePNGoogleSyncToolStripMenuItem.Name = "BeendePNGoogleSyncToolStripMenuItem"
-        Me.BeendePNGoogleSyncToolStripMenuItem.Size = New System.Drawing.Size(224, 22)
-        Me.BeendePNGoogleSyncToolStripMenuItem.Text = "ZENDAVIO-MySQL Backup beenden"
+        Me.BeendePNMySQLBackupToolStripMenuItem.Name = "BeendePNMySQLBackupToolStripMenuItem"
+        Me.BeendePNMySQLBackupToolStripMenuItem.Size = New System.Drawing.Size(224, 22)
+        Me.BeendePNMySQLBackupToolStripMenuItem.Text = "ZENDAVIO-MySQL Backup beenden"
         '
         'ToolStripSeparator1
         '
@@ -105,8 +105,8 @@ Partial Class frmMonitor
     End Sub
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents StartePNGoogleSyncToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents BeendePNGoogleSyncToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StartePNMySQLBackupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BeendePNMySQLBackupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents BeendenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents NotifyIcon1 As System.Windows.Forms.NotifyIcon

@@ -69,7 +69,7 @@ Public Class frmMonitor
         End Try
     End Sub
 
-    Private Sub StartePNGoogleSyncToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartePNGoogleSyncToolStripMenuItem.Click
+    Private Sub StartePNMySQLBackupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartePNMySQLBackupToolStripMenuItem.Click
         Try
             ' The helper must sit beside this executable. Process.Start does not wait, so the
             ' tooltip changes only on the next hover.
@@ -80,7 +80,7 @@ Public Class frmMonitor
         End Try
     End Sub
 
-    Private Sub BeendePNGoogleSyncToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BeendePNGoogleSyncToolStripMenuItem.Click
+    Private Sub BeendePNMySQLBackupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BeendePNMySQLBackupToolStripMenuItem.Click
         Try
             Process.Start(System.IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "MySQL_BatchDumper_StartStop.exe"), """Stop""")
         Catch ex As Exception

@@ -382,7 +382,7 @@ Public Class PN_MySQL_Backup : Inherits ServiceBase
         Dim LocalDrives() As System.IO.DriveInfo
         LocalDrives = System.IO.DriveInfo.GetDrives()
         Dim d As DriveInfo
-        Dim lConnWMI As Integer
+        Dim lConnResult As Integer
         Dim sDriv As String
         Dim sRet As String
         Dim dType As Integer
@@ -416,8 +416,8 @@ Public Class PN_MySQL_Backup : Inherits ServiceBase
             If dType = 4 Then  'IN CASE ITS A NETWORK DRIVE
 
                 BufferSize = Buffer.Length
-                lConnWMI = WNetGetConnection(sFilePath.Substring(0, 2), Buffer, BufferSize)
-                If lConnWMI = 0 Then 'SUCCESS!
+                lConnResult = WNetGetConnection(sFilePath.Substring(0, 2), Buffer, BufferSize)
+                If lConnResult = 0 Then 'SUCCESS!
 
                     'REMOVE ANY TRAILING NULLS
                     Buffer = Buffer.Trim()
