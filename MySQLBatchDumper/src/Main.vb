@@ -459,7 +459,7 @@ Public Class Main
                     ' Append mode, so an existing test file is extended rather than replaced
                     ' before being deleted.
                     Using writer As New System.IO.StreamWriter(System.IO.Path.Combine(txtUNC_Path.Text,
-                                                         Convert.ToString("MySQLBackup_Test.txt")),
+                                                         "MySQLBackup_Test.txt"),
                                                          True)
                         writer.WriteLine("Test Setup")
                     End Using

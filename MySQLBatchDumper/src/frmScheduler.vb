@@ -452,7 +452,7 @@ Public Class frmScheduler
 
           ' OpenOrCreate starts at offset 0, so seeking to the end is what makes this append rather
           ' than overwrite.
-          objStreamWriter.BaseStream.Seek(0, SeekOrigin.[End])
+          objStreamWriter.BaseStream.Seek(0, SeekOrigin.End)
           objStreamWriter.WriteLine()
           objStreamWriter.Write(Now)
           objStreamWriter.Write(" " & ErrorMessage & ControlChars.CrLf & "---------------------------------------------------------------------------------------------------------------------------------")

@@ -54,7 +54,6 @@ Public Class MyJob : Implements IJob
     Public Sub CreateLog(Message As String, Stacktrace As String)
         Dim ConnStr As String
         Dim myConnection As MySqlConnection
-        Dim dsET As DataSet
 
         Dim PNGUID As String
         Dim INSERT_SQL As String
@@ -62,7 +61,6 @@ Public Class MyJob : Implements IJob
         Try
             If ProtokollActive = True Then
                 ConnStr = "server=" & Server & ";user=" & User & ";pwd=" & PW & ";database=" & Database & ";port=" & Port & ";"
-                dsET = New DataSet
 
                 ' MySQL database connection
                 myConnection = New MySqlConnection(ConnStr)
@@ -116,13 +114,11 @@ Public Class MyJob : Implements IJob
 
         Dim ConnStr As String
         Dim myConnection As MySqlConnection
-        Dim dsET As DataSet
 
         Dim INSERT_SQL As String
 
         Try
             ConnStr = "server=" & Server & ";user=" & User & ";pwd=" & PW & ";database=" & Database & ";port=" & Port & ";"
-            dsET = New DataSet
 
 
             ' MySQL database connection

@@ -118,9 +118,7 @@ Class FileLogger
                            ByVal writer As StreamWriter)
 
         ' Line format is "yyyy-MM-dd HH:mm:ss | message". IsError is not written.
-        writer.WriteLine(String.Concat(New Object() {
-        entry.TimeStamp.ToString("yyyy-MM-dd HH:mm:ss"), " | ",
-        entry.Message}))
+        writer.WriteLine(entry.TimeStamp.ToString("yyyy-MM-dd HH:mm:ss") & " | " & entry.Message)
     End Sub
 
     Private Sub EnqueueLog(ByVal message As String,
@@ -378,7 +376,6 @@ Public Class PN_MySQL_Backup : Inherits ServiceBase
     ''' </summary>
     Private Function GetUNCPath(ByVal sFilePath As String) As String
 
-        Dim errVal As Integer
         Dim LocalDrives() As System.IO.DriveInfo
         LocalDrives = System.IO.DriveInfo.GetDrives()
         Dim d As DriveInfo

@@ -31,13 +31,13 @@ Public Class PipeServer
         Dim decoder = Encoding.Default.GetDecoder()
         ' VB array bounds are upper indexes, so these hold BufferSize + 1 elements; reads use only
         ' BufferSize.
-        Dim bytes = New [Byte](BufferSize) {}
-        Dim chars = New [Char](BufferSize) {}
+        Dim bytes = New Byte(BufferSize) {}
+        Dim chars = New Char(BufferSize) {}
         Dim counter As Integer = 0
         Dim msg As New StringBuilder
         Try
             ' setup pipe server
-            pipeServer = New NamedPipeServerStream(pipeName, PipeDirection.[In], 1, PipeTransmissionMode.[Message], PipeOptions.Asynchronous)
+            pipeServer = New NamedPipeServerStream(pipeName, PipeDirection.In, 1, PipeTransmissionMode.Message, PipeOptions.Asynchronous)
             ' loop listens for messages from clients 
             While True
                 ' wait for client to connect 
