@@ -54,7 +54,7 @@ Module Helpers
         End Using
     End Function
 
-    ''' <summary>A fresh database with three customers and the schema that part 002 ships.</summary>
+    ''' <summary>A fresh database with three customers and the schema that the service ships.</summary>
     Sub ResetDatabase()
         Query("DROP DATABASE IF EXISTS " & Database & "; CREATE DATABASE " & Database, "mysql")
         Query(File.ReadAllText(Path.Combine(Folder, "../../PNMySQLBackupSrv/src/Schema.sql")) &

@@ -470,13 +470,13 @@ Public Class frmScheduler
   End Sub
 
   Private Sub txtDays_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtDays.KeyPress
-    ' Only digits and backspace (Chr(8)) are accepted; InStr returns 0 when the character is not
+    ' Only digits and backspace are accepted; InStr returns 0 when the character is not
     ' in the list.
-    If InStr("0123456789" & Chr(8), e.KeyChar) = 0 Then e.Handled = True
+    If InStr("0123456789" & ControlChars.Back, e.KeyChar) = 0 Then e.Handled = True
   End Sub
 
   Private Sub txtNonDeletedObjects_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtNonDeletedObjects.KeyPress
-    If InStr("0123456789" & Chr(8), e.KeyChar) = 0 Then e.Handled = True
+    If InStr("0123456789" & ControlChars.Back, e.KeyChar) = 0 Then e.Handled = True
   End Sub
 
 End Class

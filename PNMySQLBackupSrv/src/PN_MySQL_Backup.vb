@@ -409,8 +409,8 @@ Public Class PN_MySQL_Backup : Inherits ServiceBase
             Next
 
 
-            ' 4 is DriveType.Network. dType stays 0 when no drive name matches.
-            If dType = 4 Then  'IN CASE ITS A NETWORK DRIVE
+            ' dType stays 0 when no drive name matches.
+            If dType = DriveType.Network Then  'IN CASE ITS A NETWORK DRIVE
 
                 BufferSize = Buffer.Length
                 lConnResult = WNetGetConnection(sFilePath.Substring(0, 2), Buffer, BufferSize)
